@@ -945,6 +945,7 @@ Public Class mfrmMASTER_GET                                                     
         mstrSQL = " "
         mstrSQL_Main = " "
         mstrSQL_Where = " "
+        mstrSQL_Group = " "
 
         ' Each mstrSQL_Main must end inside a WHERE clause so that subSearch_Syori can append "
         ' AND ..." text. The numbered ORDER BY positions depend on the SELECT column order, so
@@ -1036,7 +1037,7 @@ Public Class mfrmMASTER_GET                                                     
                 mstrSQL_Main = mstrSQL_Main & " SELECT NVL(CD,0) AS CD , NVL(NM,' ') AS NM " & " FROM SIIRE "
                 mstrSQL_Main = mstrSQL_Main & " WHERE " & " KAISYA = " & mintInKaisya
                 ' Keeps only suppliers whose CD equals their own CYOUAI.
-                mstrSQL_Main = mstrSQL_Main & " 　AND  CD = CYOUAI              "
+                mstrSQL_Main = mstrSQL_Main & "  AND  CD = CYOUAI              "
                 If gintDispSort_03 = 8 Then
                     mstrSQL_Order = " ORDER BY 1 "
                 Else
@@ -1229,7 +1230,7 @@ Public Class mfrmMASTER_GET                                                     
                 ' greatest name.
                 mstrSQL_Main = mstrSQL_Main & " SELECT NVL(CD,0) AS CD , MAX(NVL(NM,' ')) AS NM " & " FROM KMF "
                 mstrSQL_Main = mstrSQL_Main & " WHERE " & " KAISYA = " & mintInKaisya
-                ' mstrSQL_Group is joined only in this case's initial query.
+                ' mstrSQL_Group is joined in the initial query and in every search.
                 mstrSQL_Group = " GROUP BY CD "
                 mstrSQL_Order = " ORDER BY 1 "
                 mstrSQL = mstrSQL_Main & mstrSQL_Group & mstrSQL_Order
@@ -1378,14 +1379,14 @@ Public Class mfrmMASTER_GET                                                     
         If Me.NnsTxtSearch.Text.Length = 0 Then
             ' When the search box is empty, no filter is added and the whole list is queried again
             ' with the current range boxes.
-            mstrSQL = mstrSQL_Main & mstrSQL_Order
+            mstrSQL = mstrSQL_Main & mstrSQL_Group & mstrSQL_Order
         Else
             ' Sets mintSearchMode, both search strings and mstrSQL_Where before the parameter is
             ' bound below.
             Call subEdit_Selection()
             ' mstrSQL_Main always ends inside a WHERE clause, so the filter text begins with " AND
             ' ". The ORDER BY must stay last.
-            mstrSQL = mstrSQL_Main & " " & mstrSQL_Where & mstrSQL_Order
+            mstrSQL = mstrSQL_Main & " " & mstrSQL_Where & mstrSQL_Group & mstrSQL_Order
             ' The parameter is bound only when the chosen WHERE text names :SEARCH. A master with
             ' no case in subEdit_Selection leaves mstrSQL_Where empty, so its query runs without a
             ' text filter and needs no parameter.
