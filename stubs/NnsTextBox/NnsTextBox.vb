@@ -70,10 +70,10 @@ Namespace NnsTextBox
         End Sub
 
         Protected Overrides Sub OnValidated(ByVal e As EventArgs)
+            MyBase.OnValidated(e)
             If NnsMode = USE_MODE.数字 AndAlso NnsFormat <> "" AndAlso Text.Length > 0 Then
                 Text = Format(CDec(Text), NnsFormat)
             End If
-            MyBase.OnValidated(e)
         End Sub
     End Class
 End Namespace
