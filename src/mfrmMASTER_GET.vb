@@ -204,7 +204,7 @@ Public Class mfrmMASTER_GET                                                     
                     mstrSORT = " NM "
                 End If
             Case 81            '帳合先
-                If gintDispSort_03 = 8 Then
+                If gintDispSort_03 = 0 Then
                     mstrSORT = " CD "
                 Else
                     mstrSORT = " NM "
@@ -1038,7 +1038,7 @@ Public Class mfrmMASTER_GET                                                     
                 mstrSQL_Main = mstrSQL_Main & " WHERE " & " KAISYA = " & mintInKaisya
                 ' Keeps only suppliers whose CD equals their own CYOUAI.
                 mstrSQL_Main = mstrSQL_Main & "  AND  CD = CYOUAI              "
-                If gintDispSort_03 = 8 Then
+                If gintDispSort_03 = 0 Then
                     mstrSQL_Order = " ORDER BY 1 "
                 Else
                     mstrSQL_Order = " ORDER BY 2 "
@@ -1304,7 +1304,7 @@ Public Class mfrmMASTER_GET                                                     
                 mstrSQL_Main = mstrSQL_Main & "           NVL(S0.TENPO, 0) AS TENPO, "
                 mstrSQL_Main = mstrSQL_Main & "           NVL(S0.CD,    0) AS CD     "
                 mstrSQL_Main = mstrSQL_Main & "    FROM SETMF S0 "
-                mstrSQL_Main = mstrSQL_Main & "    WHERE S0.KAISYA = 1"
+                mstrSQL_Main = mstrSQL_Main & "    WHERE S0.KAISYA = " & mintInKaisya
                 mstrSQL_Main = mstrSQL_Main & "      AND S0.TENPO BETWEEN " & mlngCond1_From & " AND " & mlngCond1_To
                 mstrSQL_Main = mstrSQL_Main & " ) X0, SYOHN S1"
                 mstrSQL_Main = mstrSQL_Main & " WHERE X0.KAISYA = S1.KAISYA"
@@ -1674,7 +1674,7 @@ Public Class mfrmMASTER_GET                                                     
             Select Case mintInMaster
                 ' Only the listed masters filter their key column as CD. Master 13 chooses MAIN,
                 ' SUB or MAIN - 700 depending on its sub number.
-                Case 3, 4, 5, 6, 7, 9, 10, 12, 14, 26, 18, 23, 24, 222, 20, 28, 31, 69
+                Case 3, 4, 5, 6, 7, 9, 10, 14, 26, 18, 23, 24, 222, 20, 28, 31, 69
                     ' CD is numeric, so Oracle compares its text form with the pattern. Leading
                     ' zeros shown by the grid formats are not part of that text: code 42 shows as
                     ' "0042" but does not match "004%".
@@ -1682,13 +1682,16 @@ Public Class mfrmMASTER_GET                                                     
                 Case 13            'その他名
                     If mintInMasterSub = 0 Then
                         mstrSQL_Where = " AND " & "MAIN" & " LIKE :SEARCH   "
-                    ElseIf mintInMasterSub = 30 Or mintInMasterSub = 31 Or mintInMasterSub = 3 Or mintInMasterSub = 6 Or mintInMasterSub = 8 Or mintInMasterSub = 7 Then
+                    ElseIf mintInMasterSub <> 61 Then
                         mstrSQL_Where = " AND " & "SUB" & " LIKE :SEARCH   "
                     ElseIf mintInMasterSub = 61 Then
                         ' The code search tests the same shifted value the grid shows. Typing "5"
                         ' therefore matches MAIN 705, not a stored 5.
                         mstrSQL_Where = " AND " & "(MAIN - 700)" & " LIKE :SEARCH   "
                     End If
+                Case 12            '仕入単品
+                    ' A bare CD would name SYOHN's JAN here, so the listed EOS code is filtered.
+                    mstrSQL_Where = " AND " & "A.EOSCD" & " LIKE :SEARCH   "
                 Case 101           'アイテム＆商品マスター
                     mstrSQL_Where = " AND " & "A.CD" & " LIKE :SEARCH   "
                 Case 17          'セット物　検索
@@ -2332,9 +2335,10 @@ Public Class mfrmMASTER_GET                                                     
             fncSQL_EXEC = True
 
         Catch ex As Exception
-            ' The error is logged with the SQL text, and no message box is shown here. Callers see
-            ' only the False result.
-            Call mobjCmn.psbログ出力ERR(strPROGID, strSQL, Nothing)
+            ' The error is logged with the SQL text and its message, which is also shown. Callers
+            ' see the False result.
+            Call mobjCmn.psbログ出力ERR(strPROGID, strSQL, ex)
+            MsgBox(ex.Message)
             fncSQL_EXEC = False
         End Try
 
@@ -2345,6 +2349,8 @@ Public Class mfrmMASTER_GET                                                     
 #Region "DataGrid_Body_CellDoubleClick"
     Private Sub dgvbody_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvBody.CellDoubleClick
 
+        ' A double-click on a column header (row -1) chooses nothing.
+        If e.RowIndex < 0 Then Exit Sub
         Call subOutData_Set()
         Me.Close()
 
@@ -2375,8 +2381,9 @@ Public Class mfrmMASTER_GET                                                     
 
 #Region "SGCLICK"
     Private Sub dgvSIRKRT_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvBody.CellContentClick
-        ' Only content clicks in the first grid column select a row and close the dialog.
-        If e.ColumnIndex = 0 Then
+        ' Content clicks in the first grid column or on the 選択 button select a row and close the
+        ' dialog.
+        If e.ColumnIndex = 0 OrElse TypeOf dgvBody.Columns(e.ColumnIndex) Is DataGridViewButtonColumn Then
             Call subOutData_Set()
             Me.Close()
         End If

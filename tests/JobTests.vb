@@ -21,7 +21,7 @@ Public Class JobTests
     <InlineData(13, 61, "SNAME VALUES (1,705,0,'S');SNAME VALUES (1,5,0,'M')", "サイズパターン検索", "コード*", "005")>
     <InlineData(13, 3, "SNAME VALUES (1,3,1,'Summer');SNAME VALUES (1,3,2,'Spring');SNAME VALUES (1,4,3,'X')", "シーズンマスター検索", "コード*", "2,1")>
     <InlineData(14, 0, "TANTO VALUES (1,1,5,'T')", "担当者マスター検索", "コード*", "00005")>
-    <InlineData(17, 0, "SETMF VALUES (1,1,4901);SYOHN VALUES (1,1,4901,'P',0)", "セット物マスター検索", "コード*", "0000000004901")>
+    <InlineData(17, 0, "SETMF VALUES (2,1,4901);SYOHN VALUES (2,1,4901,'P',0);SETMF VALUES (1,1,4902);SYOHN VALUES (1,1,4902,'Q',0)", "セット物マスター検索", "コード*", "0000000004901", 2)>
     <InlineData(18, 0, "MIXMT VALUES (1,1,7,'X')", "ミックスマッチマスター検索", "コード*", "007")>
     <InlineData(20, 0, "TOKNM VALUES (1,1,7,'X')", "特売名マスター検索", "コード*", "007")>
     <InlineData(22, 0, "KMF VALUES (1,100,555,'C')", "顧客マスター（カードコード）検索", "コード*", "0000000000555")>
@@ -37,10 +37,12 @@ Public Class JobTests
     <InlineData(291, 0, "KIKAK VALUES (1,0,0,6,'K');KIKAK VALUES (1,0,1,7,'L')", "企画明細検索*", "企画明細*", "006")>
     <InlineData(30, 0, "HINBAN VALUES (1,'H1','N',5);MAKER VALUES (1,5,'MK')", "品番検索", "ブランド*", "MK")>
     <InlineData(69, 0, "KIKAMF VALUES (1,0,9,'K');KIKAMF VALUES (1,1,8,'L')", "顧客企画検索", "コード*", "9")>
-    Public Sub ListsMaster(master As Integer, subMaster As Integer, inserts As String, title As String, caption As String, codes As String)
+    Public Sub ListsMaster(master As Integer, subMaster As Integer, inserts As String, title As String, caption As String, codes As String,
+                           Optional company As Integer = 1)
         Rows(inserts)
         Dim f = NewDialog(master)
         f.mintInMasterSub = subMaster
+        f.mintInKaisya = company
         Run(f, Sub()
                    Assert.Equal(title, Ctl(Of Label)(f, "lblTITLE").Text)
                    Assert.Equal(caption, Grid(f).Columns(0).HeaderText)
@@ -50,13 +52,16 @@ Public Class JobTests
         Assert.Empty(Messages)
     End Sub
 
-    ' Job 2: code search, partial through F11 and prefix through 検索, lists the codes that match.
+    ' Job 2: code search, partial through F11 and prefix through 検索, lists the codes that match;
+    ' master 12 matches its listed EOS code, not the product's JAN.
     <Theory>
-    <InlineData(False, "00012,00123,00312")>
-    <InlineData(True, "00012,00123")>
-    Public Sub SearchesByCode(prefix As Boolean, codes As String)
-        Rows("TENPO VALUES (1,12,'A',0);TENPO VALUES (1,123,'B',0);TENPO VALUES (1,312,'C',0);TENPO VALUES (1,45,'D',0)")
-        Dim f = NewDialog(3)
+    <InlineData(3, False, "00012,00123,00312")>
+    <InlineData(3, True, "00012,00123")>
+    <InlineData(12, True, "0000000000120")>
+    Public Sub SearchesByCode(master As Integer, prefix As Boolean, codes As String)
+        Rows("TENPO VALUES (1,12,'A',0);TENPO VALUES (1,123,'B',0);TENPO VALUES (1,312,'C',0);TENPO VALUES (1,45,'D',0);" &
+             "EOSCD VALUES (1,1,120,4901,5);EOSCD VALUES (1,1,77,123,5);SYOHN VALUES (1,1,4901,'P',0);SYOHN VALUES (1,1,123,'Q',0)")
+        Dim f = NewDialog(master)
         Run(f, Sub()
                    Ctl(Of RadioButton)(f, "rdbCd").Checked = True
                    Ctl(Of Control)(f, "NnsTxtSearch").Text = "12"
@@ -125,6 +130,7 @@ Public Class JobTests
     <InlineData("F12", 3, "TENPO VALUES (1,1,'A',0);TENPO VALUES (1,2,'B',0)", "True 2 - B -")>
     <InlineData("Select", 3, "TENPO VALUES (1,1,'A',0);TENPO VALUES (1,2,'B',0)", "True 2 - B -")>
     <InlineData("FirstColumn", 3, "TENPO VALUES (1,1,'A',0);TENPO VALUES (1,2,'B',0)", "True 2 - B -")>
+    <InlineData("Button", 24, "ZIPMF VALUES (1000001,'東京都','千代田区')", "True 1000001 - 東京都 千代田区")>
     <InlineData("F12", 24, "ZIPMF VALUES (1000001,'東京都','千代田区')", "True 1000001 - 東京都 千代田区")>
     <InlineData("F12", 30, "HINBAN VALUES (1,'H1','N1',5);HINBAN VALUES (1,'H2','N2',6);MAKER VALUES (1,5,'MK')", "True 5 H1 N1 -")>
     <InlineData("F12", 30, "HINBAN VALUES (1,'H1','N1',5);HINBAN VALUES (1,'H2','N2',6)", "True 0 H2 N2 -")>
@@ -141,6 +147,8 @@ Public Class JobTests
                        Case "F12" : Key(f, Keys.F12)
                        Case "Select" : Ctl(Of Button)(f, "cmdSelect").PerformClick()
                        Case "FirstColumn" : Raise(g, "OnCellContentClick", New DataGridViewCellEventArgs(0, last))
+                       Case "Button" : Raise(g, "OnCellContentClick", New DataGridViewCellEventArgs(
+                                             g.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.HeaderText = "選択").Index, last))
                    End Select
                    Assert.False(f.Visible)
                End Sub)
@@ -222,7 +230,7 @@ Public Class JobTests
         Dim f = NewDialog(3, open:=False)
         Run(f, Sub() Assert.True(f.Visible And Not Grid(f).Visible))
         Assert.Matches("\tFrmMASTER_GET\t +SELECT .* FROM TENPO +WHERE +KAISYA = 1 +ORDER BY 1 ", IO.File.ReadAllText(log))
-        Assert.Empty(Messages)
+        Assert.Single(Messages)
     End Sub
 
     ' Job 12: in code search the box takes digits only, and a value of zero clears it.

@@ -27,11 +27,12 @@ Public Class RuleTests
                End Sub)
     End Sub
 
-    ' Master 13's code search: sub 0 on MAIN, sub 61 on MAIN - 700, a named sub on SUB.
+    ' Master 13's code search: sub 0 on MAIN, sub 61 on MAIN - 700, any other sub on SUB.
     <Theory>
     <InlineData(0, "SNAME VALUES (1,5,0,'M');SNAME VALUES (1,6,0,'N');SNAME VALUES (1,3,5,'X')", "005")>
     <InlineData(61, "SNAME VALUES (1,705,0,'S');SNAME VALUES (1,706,0,'T');SNAME VALUES (1,5,0,'M')", "005")>
     <InlineData(3, "SNAME VALUES (1,3,5,'A');SNAME VALUES (1,3,15,'B');SNAME VALUES (1,3,6,'C');SNAME VALUES (1,5,0,'M')", "15,5")>
+    <InlineData(90, "SNAME VALUES (1,90,5,'A');SNAME VALUES (1,90,15,'B');SNAME VALUES (1,90,6,'C')", "5,15")>
     Public Sub SubMasterCodeSearch(subMaster As Integer, inserts As String, codes As String)
         Rows(inserts)
         Dim f = NewDialog(13)
