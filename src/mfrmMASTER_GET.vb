@@ -607,7 +607,7 @@ Public Class mfrmMASTER_GET                                                     
 #End Region
 
 #Region " 戻るボタン処理"
-    Private Sub cmdExit_Click1(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdExit.Click
+    Private Sub cmdExit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdExit.Click
 
         mblnOutFlag = False
         mlngInCd = 0                                                                                     '（単品のみの条件）
@@ -619,7 +619,7 @@ Public Class mfrmMASTER_GET                                                     
 #End Region
 
 #Region " 中止ボタン処理"
-    Private Sub cmdCancel_Click1(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
+    Private Sub cmdCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
         Call subProc_Cancel()
     End Sub
 #End Region
@@ -1435,7 +1435,7 @@ Public Class mfrmMASTER_GET                                                     
 
     End Sub
 
-    Private Sub rdbKana_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdbNm.CheckedChanged
+    Private Sub rdbNm_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdbNm.CheckedChanged
 
         Call pnlCd_Kana_Ctrl()
         Me.NnsTxtSearch.Focus()
@@ -2379,8 +2379,8 @@ Public Class mfrmMASTER_GET                                                     
 #End Region
 
 
-#Region "SGCLICK"
-    Private Sub dgvSIRKRT_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvBody.CellContentClick
+#Region "DataGrid_Body_CellContentClick"
+    Private Sub dgvbody_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvBody.CellContentClick
         ' Content clicks in the first grid column or on the 選択 button select a row and close the
         ' dialog.
         If e.ColumnIndex = 0 OrElse TypeOf dgvBody.Columns(e.ColumnIndex) Is DataGridViewButtonColumn Then
