@@ -158,7 +158,7 @@ Public Class mfrmMASTER_GET                                                     
     '''************************************************* 
     Private Sub SubNM_Sort(ByVal intMaster As Integer)
         Dim objDataTable As DataTable
-        Dim mstrSORT As String = " CD "
+        Dim strSORT As String = " CD "
         Dim objDataView As DataView
         Dim objRowView As DataRowView
 
@@ -167,154 +167,154 @@ Public Class mfrmMASTER_GET                                                     
         Select Case intMaster
             Case 3            '店舗
                 If gintDispSort_03 = 0 Then
-                    mstrSORT = " CD "
+                    strSORT = " CD "
                 Else
-                    mstrSORT = " NM "
+                    strSORT = " NM "
                 End If
             Case 31           '事業部店舗
-                mstrSORT = " CD "
+                strSORT = " CD "
             Case 4            'ﾚｼﾞｽｷｬﾝ集信
                 If gintDispSort_04 = 0 Then
-                    mstrSORT = " CD "
+                    strSORT = " CD "
                 Else
-                    mstrSORT = " NM "
+                    strSORT = " NM "
                 End If
             Case 5            'アイテム
                 If gintDispSort_05 = 0 Then
-                    mstrSORT = " CD "
+                    strSORT = " CD "
                 Else
-                    mstrSORT = " NM "
+                    strSORT = " NM "
                 End If
             Case 6            '分類
                 If gintDispSort_06 = 0 Then
-                    mstrSORT = " CD "
+                    strSORT = " CD "
                 Else
-                    mstrSORT = " NM "
+                    strSORT = " NM "
                 End If
             Case 7            '大分類
                 If gintDispSort_07 = 0 Then
-                    mstrSORT = " CD "
+                    strSORT = " CD "
                 Else
-                    mstrSORT = " NM "
+                    strSORT = " NM "
                 End If
             Case 8            '仕入先
                 If gintDispSort_08 = 0 Then
-                    mstrSORT = " CD "
+                    strSORT = " CD "
                 Else
-                    mstrSORT = " NM "
+                    strSORT = " NM "
                 End If
             Case 81            '帳合先
                 If gintDispSort_03 = 0 Then
-                    mstrSORT = " CD "
+                    strSORT = " CD "
                 Else
-                    mstrSORT = " NM "
+                    strSORT = " NM "
                 End If
             Case 9            'メーカー
                 If gintDispSort_09 = 0 Then
-                    mstrSORT = " CD "
+                    strSORT = " CD "
                 Else
-                    mstrSORT = " NM "
+                    strSORT = " NM "
                 End If
             Case 10            '商品
                 If gintDispSort_10 = 0 Then
-                    mstrSORT = " CD "
+                    strSORT = " CD "
                 Else
-                    mstrSORT = " NM "
+                    strSORT = " NM "
                 End If
             Case 101            'アイテム＆商品マスター
                 If gintDispSort_03 = 0 Then
-                    mstrSORT = " GRUP , CD "
+                    strSORT = " GRUP , CD "
                 Else
-                    mstrSORT = " NM "
+                    strSORT = " NM "
                 End If
             Case 12            '仕入単品
-                mstrSORT = " CD "
+                strSORT = " CD "
             Case 13            'その他名
                 If mintInMasterSub = 0 Then
-                    mstrSORT = " CD "
+                    strSORT = " CD "
                 Else
                     If mintInMasterSub = 61 Then
-                        mstrSORT = " CD "
+                        strSORT = " CD "
                     Else
                         Select Case mintInMasterSub
                             Case 3 'シーズン
                                 If gintDispSort_1303 = 0 Then
                                     ' Season code order is descending, matching the "ORDER BY 1
                                     ' desc" built for the same case in subNewSQL_Set.
-                                    mstrSORT = " CD DESC "
+                                    strSORT = " CD DESC "
                                 Else
-                                    mstrSORT = " NM "
+                                    strSORT = " NM "
                                 End If
                             Case 6 'サイズ
                                 If gintDispSort_1306 = 0 Then
-                                    mstrSORT = " CD "
+                                    strSORT = " CD "
                                 Else
-                                    mstrSORT = " NM  "
+                                    strSORT = " NM  "
                                 End If
                             Case 8 'カラー
                                 If gintDispSort_1308 = 0 Then
-                                    mstrSORT = " CD "
+                                    strSORT = " CD "
                                 Else
-                                    mstrSORT = " NM "
+                                    strSORT = " NM "
                                 End If
                             Case Else
-                                mstrSORT = " CD "
+                                strSORT = " CD "
                         End Select
                     End If
                 End If
             Case 14            '担当者マスター
                 If gintDispSort_14 = 0 Then
-                    mstrSORT = " CD "
+                    strSORT = " CD "
                 Else
-                    mstrSORT = " NM "
+                    strSORT = " NM "
                 End If
             Case 18            '特売マスター
-                mstrSORT = " CD "
+                strSORT = " CD "
             Case 20            '特売マスター
-                mstrSORT = " CD "
+                strSORT = " CD "
             Case 222                '顧客マスター（履歴コード）検索
-                mstrSORT = " CD "
+                strSORT = " CD "
             Case 22, 221             '顧客マスター（カードコード）検索
                 If gintDispSort_22 = 0 Then
-                    mstrSORT = " CD "
+                    strSORT = " CD "
                 Else
-                    mstrSORT = " NM "
+                    strSORT = " NM "
                 End If
             Case 23                  'クラスマスター検索
                 If gintDispSort_23 = 0 Then
-                    mstrSORT = " CD "
+                    strSORT = " CD "
                 Else
-                    mstrSORT = " NM "
+                    strSORT = " NM "
                 End If
             Case 24                '郵便（住所-1）
-                mstrSORT = " CD "
+                strSORT = " CD "
             Case 241                '郵便（住所-2）
-                mstrSORT = " CD "
+                strSORT = " CD "
             Case 25               'タックス名マスター
-                mstrSORT = " CD "
+                strSORT = " CD "
             Case 26               'ラベルコントロールマスター
-                mstrSORT = " CD "
+                strSORT = " CD "
             Case 28            ' 予約売価変更マスター検索
-                mstrSORT = " CD "
+                strSORT = " CD "
             Case 17            ' セット物検索
-                mstrSORT = " CD "
+                strSORT = " CD "
             Case 30            '品番マスター 検索
-                mstrSORT = " MCD , CD "
+                strSORT = " MCD , CD "
             Case 29            '企画 検索
-                mstrSORT = " CD "
+                strSORT = " CD "
             Case 291      '企画明細検索*
-                mstrSORT = " CD "
+                strSORT = " CD "
             Case 69       '顧客企画
-                mstrSORT = " CD "
+                strSORT = " CD "
         End Select
 
         ' The view sorts by the named columns and the rows are copied into a clone in that order.
-        ' Every name in mstrSORT must exist in the result set. " GRUP , CD " suits master 101 and
+        ' Every name in strSORT must exist in the result set. " GRUP , CD " suits master 101 and
         ' " MCD , CD " suits master 30; any other set of columns would make the Sort assignment
         ' throw.
         objDataView = mDBTable.DefaultView
         objDataTable = mDBTable.Clone
-        objDataView.Sort = mstrSORT
+        objDataView.Sort = strSORT
         For Each objRowView In objDataView
             objDataTable.ImportRow(objRowView.Row)
         Next
@@ -540,7 +540,7 @@ Public Class mfrmMASTER_GET                                                     
 #End Region
 
 
-#Region "FOMR CLOSE"
+#Region "FORM CLOSE"
 
     '''*************************************************
     '''<summary>
@@ -2037,10 +2037,10 @@ Public Class mfrmMASTER_GET                                                     
 #Region " Sub subDataGrid_Set_13()  13カラムタイプ"
 
     ''' <summary>
-    ''' intMainKey is the sub number. Subs 0 and 61 show three digits, and subs 15, 30, 31 and 32
-    ''' show ten digits.
+    ''' Columns for master 13's sub intMasterSub. Subs 0 and 61 show three digits, and subs 15, 30,
+    ''' 31 and 32 show ten digits.
     ''' </summary>
-    Private Sub subDataGrid_Set_13(ByVal intMainKey As Integer)
+    Private Sub subDataGrid_Set_13(ByVal intMasterSub As Integer)
         Dim wintIndex As Integer
         Dim objCLM_ID As DataGridViewTextBoxColumn = New DataGridViewTextBoxColumn
         Dim objCLM_SEL As DataGridViewButtonColumn = New DataGridViewButtonColumn
@@ -2057,7 +2057,7 @@ Public Class mfrmMASTER_GET                                                     
         objCLM_ID.Width = 80
         objCLM_ID.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         objCLM_ID.HeaderText = mstrName1
-        Select Case intMainKey
+        Select Case intMasterSub
             Case 0, 61
                 objCLM_ID.DefaultCellStyle.Format = "000"
             Case 15
@@ -2079,7 +2079,7 @@ Public Class mfrmMASTER_GET                                                     
         objCLM_ID.SortMode = DataGridViewColumnSortMode.Automatic
         objCLM_ID.Width = 260
         objCLM_ID.HeaderText = mstrName2
-        Select Case intMainKey
+        Select Case intMasterSub
             Case 0, 15
             Case 30, 31, 32
         End Select
@@ -2469,11 +2469,11 @@ Public Class mfrmMASTER_GET                                                     
         If System.IO.File.Exists(mstrIni_File) Then
             Call subINI_File_Read()
         Else
-            Call sunInI_Defalt_set()
+            Call subINI_Default_Set()
         End If
         ' Both paths end here, so mdtbName is filled whether the captions came from the file or
         ' from the defaults.
-        Call subDTBINT_To_dtbName()
+        Call subDtbIni_To_dtbName()
     End Sub
     ''' <summary>
     ''' Reads with the system default encoding. The first line is a header and is skipped. Each
@@ -2522,9 +2522,9 @@ Public Class mfrmMASTER_GET                                                     
     ''' <summary>
     ''' Writes the header and rows 0 to mintIni_max in the layout subINI_File_Read expects.
     ''' </summary>
-    Private Sub sunInI_Defalt_set()
+    Private Sub subINI_Default_Set()
         Dim SW As System.IO.StreamWriter
-        Dim ibln条件_開始 As Integer
+        Dim intI As Integer
         Dim strWrite As String
 
 
@@ -2538,9 +2538,9 @@ Public Class mfrmMASTER_GET                                                     
         strWrite = strWrite & vbCrLf
         Call subINI_File_Write(SW, strWrite)
 
-        For ibln条件_開始 = 0 To mintIni_max
+        For intI = 0 To mintIni_max
 
-            With dtbIni_data(ibln条件_開始)
+            With dtbIni_data(intI)
 
 
                 '-------------------------------_　明細行書き込み　--------------------
@@ -2569,14 +2569,14 @@ Public Class mfrmMASTER_GET                                                     
         File.Write(strdata) 'ヘッダー部書き込み
 
     End Sub
-    Private Sub subDTBINT_To_dtbName()
-        Dim ibln条件_開始 As Integer
+    Private Sub subDtbIni_To_dtbName()
+        Dim intI As Integer
 
         '---------------------------------------------
         'dtbIni_data To dtbName(copy本体) Set Value
         '---------------------------------------------
-        For ibln条件_開始 = 0 To mintIni_max
-            SubmdtbName_作成(ibln条件_開始)
+        For intI = 0 To mintIni_max
+            SubmdtbName_作成(intI)
         Next
 
     End Sub
