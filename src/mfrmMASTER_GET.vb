@@ -27,7 +27,7 @@ Public Class mfrmMASTER_GET                                                     
     ''' <summary>
     ''' Store number used by masters 101, 14 and 69.
     ''' </summary>
-    Public mintIn処理店舗 As Integer = CInt(0)
+    Public mintIn処理店舗 As Integer = 0
 
     Public mblnInCond1_Flag As Boolean = False
     Public mstrInCond1_Name As String = " "
@@ -756,7 +756,7 @@ Public Class mfrmMASTER_GET                                                     
         End If
 
         '初期化処理
-        If mintInMaster = CInt(13) And mintInMasterSub <> CInt(0) Then          'その他名の場合
+        If mintInMaster = 13 And mintInMasterSub <> 0 Then          'その他名の場合
             ' Captions are keyed by (master, sub), but only master 13 uses its sub number. Every
             ' other master looks up sub 0. A missing key leaves the title and captions blank and
             ' sets SerPos and SerType to 0, which means code search with prefix match.
@@ -1163,9 +1163,9 @@ Public Class mfrmMASTER_GET                                                     
                     ' SNAME rows for a sub-master are those whose MAIN equals the sub number. The
                     ' list shows their SUB as the code.
                     mstrSQL_Main = mstrSQL_Main & " SELECT  NVL(SUB,0) AS CD , NVL(NM,' ') AS NM " & " FROM SNAME "
-                    mstrSQL_Main = mstrSQL_Main & " WHERE   KAISYA = " & mintInKaisya.ToString
-                    mstrSQL_Main = mstrSQL_Main & " AND     MAIN   = " & mintInMasterSub.ToString
-                    mstrSQL_Main = mstrSQL_Main & " AND SUB BETWEEN  " & mlngCond1_From.ToString & " AND " & mlngCond1_To.ToString
+                    mstrSQL_Main = mstrSQL_Main & " WHERE   KAISYA = " & mintInKaisya
+                    mstrSQL_Main = mstrSQL_Main & " AND     MAIN   = " & mintInMasterSub
+                    mstrSQL_Main = mstrSQL_Main & " AND SUB BETWEEN  " & mlngCond1_From & " AND " & mlngCond1_To
 
                     Select Case mintInMasterSub
                         Case 3 'シーズン
@@ -1735,9 +1735,6 @@ Public Class mfrmMASTER_GET                                                     
 
         fcGet_Exec = False
 
-        '変数定義
-        Dim decCnt As Decimal = 0D
-
         ' Repaints before a possibly slow query so the dialog is not left half drawn.
         Me.Refresh()
 
@@ -1754,7 +1751,6 @@ Public Class mfrmMASTER_GET                                                     
             cmdSelect.Visible = False
             lblSelect.Visible = False
 
-            decCnt = mDBTable.Rows.Count
             ' A message box reports no rows. The grid is already hidden at this point.
             If mDBTable.Rows.Count = 0 Then
                 MsgBox("対象データは見つかりませんでした")                                   '2013/03/06
@@ -2131,7 +2127,6 @@ Public Class mfrmMASTER_GET                                                     
     Private Sub subDataGrid_Set_24()
 
         Dim wintIndex As Integer
-        Dim wintHaba As Integer = 0
         Dim objCLM_ID As DataGridViewTextBoxColumn = New DataGridViewTextBoxColumn
         Dim objCLM_SEL As DataGridViewButtonColumn = New DataGridViewButtonColumn
 
@@ -2139,8 +2134,6 @@ Public Class mfrmMASTER_GET                                                     
         For wintIndex = (dgvBody.Columns.Count - 1) To 0 Step -1
             dgvBody.Columns.RemoveAt(wintIndex)
         Next
-
-        wintHaba = 0
 
         'カラムスタイル設定
         objCLM_ID = Nothing
@@ -2310,10 +2303,8 @@ Public Class mfrmMASTER_GET                                                     
 #End Region
 
     '/　
-#Region "Sub fncSQL_EXEC(ByVal strSQL As String, ByVal strPROGID As String)"
+#Region "Function fncSQL_EXEC(ByVal strPROGID As String, ByVal strSQL As String) As Boolean"
     Private Function fncSQL_EXEC(ByVal strPROGID As String, ByVal strSQL As String) As Boolean
-
-        Dim intI As Integer = 0
 
         'SQL文実行
         Try
