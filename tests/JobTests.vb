@@ -1,9 +1,9 @@
-' One test for each job of shared/JOBS.md, through the dialog as a calling program uses it.
+' One test for each thing the dialog does for a calling program, used the way that program uses it.
 Imports frmMASTER_GET
 
 <Collection("Dialog")>
 Public Class JobTests
-    ' Job 1: each master lists its own rows, titled and captioned from its INI row, in its code format.
+    ' Each master lists its own rows, titled and captioned from its INI row, in its code format.
     <Theory>
     <InlineData(3, 0, "TENPO VALUES (1,1,'A',0);TENPO VALUES (1,2,'B',0);TENPO VALUES (2,3,'C',0)", "店舗マスター検索", "コード*", "00001,00002")>
     <InlineData(31, 0, "TENPO VALUES (1,1,'A',1);TENPO VALUES (1,2,'B',0)", "事業部店舗マスター検索", "コード*", "00001")>
@@ -52,7 +52,7 @@ Public Class JobTests
         Assert.Empty(Messages)
     End Sub
 
-    ' Job 2: code search, partial through F11 and prefix through 検索, lists the codes that match;
+    ' Code search, partial through F11 and prefix through 検索, lists the codes that match;
     ' master 12 matches its listed EOS code, not the product's JAN.
     <Theory>
     <InlineData(3, False, "00012,00123,00312")>
@@ -75,7 +75,7 @@ Public Class JobTests
                End Sub)
     End Sub
 
-    ' Job 3: name search, prefix or partial; the postal masters match across both address parts.
+    ' Name search, prefix or partial; the postal masters match across both address parts.
     <Theory>
     <InlineData(3, True, "Ab", "TENPO VALUES (1,1,'Abc',0);TENPO VALUES (1,2,'xAb',0);TENPO VALUES (1,3,'Abd',0)", "00001,00003")>
     <InlineData(3, False, "Ab", "TENPO VALUES (1,1,'Abc',0);TENPO VALUES (1,2,'xAb',0);TENPO VALUES (1,3,'b',0)", "00001,00002")>
@@ -92,7 +92,7 @@ Public Class JobTests
                End Sub)
     End Sub
 
-    ' Job 4: the range rows show the caller's values, and a search follows the edited range.
+    ' The range rows show the caller's values, and a search follows the edited range.
     <Fact>
     Public Sub NarrowsByRange()
         Rows("EOSCD VALUES (1,1,71,4901,5);EOSCD VALUES (1,1,72,4902,6);EOSCD VALUES (1,2,73,4903,5);" &
@@ -112,7 +112,7 @@ Public Class JobTests
                End Sub)
     End Sub
 
-    ' Job 5: sort 1 lists by name, 0 by code.
+    ' Sort 1 lists by name, 0 by code.
     <Theory>
     <InlineData(0, "00001,00002")>
     <InlineData(1, "00002,00001")>
@@ -123,7 +123,7 @@ Public Class JobTests
         Run(f, Sub() Assert.Equal(codes, Column(f)))
     End Sub
 
-    ' Job 6: each way of choosing the last row closes the dialog with that row's outputs.
+    ' Each way of choosing the last row closes the dialog with that row's outputs.
     <Theory>
     <InlineData("DoubleClick", 3, "TENPO VALUES (1,1,'A',0);TENPO VALUES (1,2,'B',0)", "True 2 - B -")>
     <InlineData("Enter", 3, "TENPO VALUES (1,1,'A',0);TENPO VALUES (1,2,'B',0)", "True 2 - B -")>
@@ -155,7 +155,7 @@ Public Class JobTests
         Assert.Equal(outputs, String.Join(" ", f.mblnOutFlag, f.mlngOutCD, If(f.mstrOutCD, "-"), f.mstrOutNM, If(f.mstrOutNM2, "-")))
     End Sub
 
-    ' Job 7: F3 or 中止 hides the grid and the select buttons and clears the search box.
+    ' F3 or 中止 hides the grid and the select buttons and clears the search box.
     <Theory>
     <InlineData(True)>
     <InlineData(False)>
@@ -170,7 +170,7 @@ Public Class JobTests
                End Sub)
     End Sub
 
-    ' Job 8: F1 or 戻る leaves with Cancel, mblnOutFlag False and mlngInCd 0.
+    ' F1 or 戻る leaves with Cancel, mblnOutFlag False and mlngInCd 0.
     <Theory>
     <InlineData(True)>
     <InlineData(False)>
@@ -186,7 +186,7 @@ Public Class JobTests
         Assert.Equal("Cancel False 0", String.Join(" ", result, f.mblnOutFlag, f.mlngInCd))
     End Sub
 
-    ' Job 9: a missing INI file is written with the defaults; an edited caption shows.
+    ' A missing INI file is written with the defaults; an edited caption shows.
     <Fact>
     Public Sub CaptionsFromIni()
         Dim ini = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "INI", "MASTER_GET.INI")
@@ -204,7 +204,7 @@ Public Class JobTests
         End Try
     End Sub
 
-    ' Job 10: no rows gives the message and the search state.
+    ' No rows gives the message and the search state.
     <Fact>
     Public Sub ReportsEmptyResult()
         Rows("")
@@ -213,7 +213,7 @@ Public Class JobTests
         Assert.Equal({"対象データは見つかりませんでした"}, Messages)
     End Sub
 
-    ' Job 10: over 500 rows asks with the count; No leaves the list hidden.
+    ' Over 500 rows asks with the count; No leaves the list hidden.
     <Fact>
     Public Sub AsksBeforeLargeResult()
         Rows("TENPO VALUES " & String.Join(",", Enumerable.Range(1, 501).Select(Function(i) $"(1,{i},'A',0)")))
@@ -222,7 +222,7 @@ Public Class JobTests
         Assert.Contains("抽出件数 : 000501 件です。", Assert.Single(Messages))
     End Sub
 
-    ' Job 11: a failing query is logged with the program id and the SQL, and the dialog stays open.
+    ' A failing query is logged with the program id and the SQL, and the dialog stays open.
     <Fact>
     Public Sub LogsFailingQuery()
         Dim log = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ERR.LOG")
@@ -233,7 +233,7 @@ Public Class JobTests
         Assert.Single(Messages)
     End Sub
 
-    ' Job 12: in code search the box takes digits only, and a value of zero clears it.
+    ' In code search the box takes digits only, and a value of zero clears it.
     <Fact>
     Public Sub CodeSearchBoxTakesDigits()
         Rows("TENPO VALUES (1,1,'A',0)")
@@ -249,7 +249,7 @@ Public Class JobTests
                End Sub)
     End Sub
 
-    ' Job 12: master 13's range From below 1 is refused with its message.
+    ' Master 13's range From below 1 is refused with its message.
     <Fact>
     Public Sub RefusesSubMasterFromBelowOne()
         Rows("SNAME VALUES (1,3,1,'A')")

@@ -1,4 +1,4 @@
-' Tests of the rules that the jobs rest on, each on a path that no job test takes.
+' Tests of the rules that the dialog's uses rest on, each on a path that no test in JobTests takes.
 <Collection("Dialog")>
 Public Class RuleTests
     ' Master 222 groups KMF by code in every search: one row per code, named with its greatest name.
