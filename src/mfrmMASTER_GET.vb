@@ -2075,10 +2075,6 @@ Public Class mfrmMASTER_GET                                                     
         objCLM_ID.SortMode = DataGridViewColumnSortMode.Automatic
         objCLM_ID.Width = 260
         objCLM_ID.HeaderText = mstrName2
-        Select Case intMasterSub
-            Case 0, 15
-            Case 30, 31, 32
-        End Select
 
         'dvbody 反映
         dgvBody.Columns.Insert(1, objCLM_ID)
